@@ -11,13 +11,13 @@ Public Class Processes
             ' failure branch.
             If ProcessesRunning(TextBox1.Text) = 1 Then
                 SettingsStore.SettingKey = TextBox1.Text
-                Form1.Button1.Enabled = True
-                Form1.Button2.Enabled = False
+                Main.Button1.Enabled = True
+                Main.Button2.Enabled = False
                 SettingsStore.CurrentCount = SettingsStore.LoadCount()
                 Me.Close()
             Else
-                Form1.Button1.Enabled = False
-                Form1.Button2.Enabled = False
+                Main.Button1.Enabled = False
+                Main.Button2.Enabled = False
                 MsgBox("Process is not found. Are you sure the process name is correct?", MsgBoxStyle.Exclamation, "Process Not Found")
             End If
         Else
