@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Namespace ExternalCrosshairV2
 ''' <summary>
 ''' Paints a crosshair straight onto a device context, pixel by pixel, centred on the main window of
-''' the process whose name is typed in Form3, and paints it again on every tick of the DrawCrosshair
+''' the process whose name is typed in Processes, and paints it again on every tick of the DrawCrosshair
 ''' timer. Main_Load copies the saved colour and shape names into Form2's radio buttons, and each
 ''' tick reads those same buttons back, so Form2's default instance holds the user's live choice.
 ''' Button1 starts the timer, and Button2 or any failure inside a tick stops it. Each of these paths
@@ -121,20 +121,35 @@ Public Class Main
     End Function
 
     ''' <summary>
-    ''' Returns the main window title of the first process whose name matches Form3's text box,
+    ''' Returns the main window title of the first process whose name matches the Processes text box,
     ''' matched the way Process.GetProcessesByName matches names, without the file extension; when
     ''' nothing matches, indexing the empty array throws IndexOutOfRangeException to the caller.
     ''' </summary>
     Public Shared Function GetWindowName() As String
-        Dim m As String = Process.GetProcessesByName(Form3.TextBox1.Text)(0).MainWindowTitle
+        Dim m As String = Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowTitle
         Return m
     End Function
+
+    ''' <summary>
+    ''' Reads the window's restored placement through GetWindowPlacement: its left and top edges,
+    ''' its location and size on the screen, and its show state.
+    ''' </summary>
+    Private Sub GetWindowPos(ByVal hwnd As Integer, ByRef x As Integer, ByRef y As Integer, ByRef location As Point, ByRef size As Size, ByRef showCmd As WNDSTATE)
+        Dim placement As New WindowPlacement
+        placement._length = Marshal.SizeOf(placement)
+        GetWindowPlacement(New IntPtr(hwnd), placement)
+        x = placement._normalPosition.X
+        y = placement._normalPosition.Y
+        location = New Point(x, y)
+        size = New Size(placement._normalPosition.Width - x, placement._normalPosition.Height - y)
+        showCmd = CType(placement._showCmd, WNDSTATE)
+    End Sub
 
     ''' <summary>
     ''' Releases the shared cdc handle; this has to come after the timer has stopped, since any
     ''' later tick would call SetPixel on a deleted handle.
     ''' </summary>
-    Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         DeleteDC(cdc)
     End Sub
 
@@ -151,9 +166,9 @@ Public Class Main
         Try
             ' Both calls index the first matching process, so an empty match throws here and jumps
             ' to the catch block; ShowWindow's 1 shows the window in its normal state.
-            AppActivate(Process.GetProcessesByName(Form3.TextBox1.Text)(0).Id)
-            ShowWindow(Process.GetProcessesByName(Form3.TextBox1.Text)(0).MainWindowHandle, 1)
-            ' Options (Button4) stays disabled while drawing, so Form3, whose process name every
+            AppActivate(Process.GetProcessesByName(Processes.TextBox1.Text)(0).Id)
+            ShowWindow(Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowHandle, 1)
+            ' Options (Button4) stays disabled while drawing, so Processes, whose process name every
             ' tick reads, cannot be opened from this form mid-draw.
             Form1.Button1.Enabled = True
             Form1.Button2.Enabled = True
@@ -186,7 +201,7 @@ Public Class Main
             ' Looking the process up on every tick lets the crosshair follow the window, and it is
             ' also how a closed game is noticed: the empty match throws and the catch block stops
             ' drawing.
-            Dim wnd As Integer = CInt(Process.GetProcessesByName(Form3.TextBox1.Text)(0).MainWindowHandle)
+            Dim wnd As Integer = CInt(Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowHandle)
             Dim windowX As Integer
             Dim windowY As Integer
             Dim windowLocation As Point
@@ -626,6 +641,7 @@ Public Class Main
             Form1.Button1.Enabled = False
             Form1.Button2.Enabled = False
             Form1.Button3.Enabled = False
+            Button4.Enabled = True
             MsgBox("Unable to find the game window.")
         End Try
     End Sub
@@ -743,11 +759,11 @@ Public Class Main
     End Sub
 
     ''' <summary>
-    ''' Opens Form3 modally, where the process name used by every lookup is entered; this button is
+    ''' Opens Processes modally, where the process name used by every lookup is entered; this button is
     ''' disabled while drawing.
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Form3.ShowDialog()
+        Processes.ShowDialog()
     End Sub
 
     ''' <summary>
