@@ -31,8 +31,6 @@ int32_t GetWindowPlacement(void *hwnd, WINDOWPLACEMENT *placement)
     XGetGeometry(display, DefaultRootWindow(display), &root, &x, &y, &width, &height, &border, &depth);
     placement->flags = 0;
     placement->showCmd = SW_SHOWNORMAL;
-    placement->minPosition.x = placement->minPosition.y = -1;
-    placement->maxPosition.x = placement->maxPosition.y = -1;
     placement->normalPosition.left = x;
     placement->normalPosition.top = y;
     placement->normalPosition.right = x + (int32_t)width;
