@@ -22,7 +22,7 @@ Public Class Main
     ''' rasterCircle; Main_FormClosing is the only place that deletes it, so no drawing may follow
     ''' that call.
     ''' </summary>
-    Private cdc As IntPtr = CreateDC("", Nothing, Nothing, IntPtr.Zero)
+    Private cdc As IntPtr = CreateDC("DISPLAY", Nothing, Nothing, IntPtr.Zero)
     ''' <summary>
     ''' Half the screen size, rounded by CInt, which rounds halves to even: a 1366-pixel width gives
     ''' 683, while a 1365 width gives 682.5 and so 682.
