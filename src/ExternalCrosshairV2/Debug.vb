@@ -52,9 +52,9 @@ Public Class Debug
         If Key <> Nothing Then
             Dim Settings As String = GetSetting(Application.ProductName, Application.ProductName, "ClientIndex", CStr(11))
             Dim Pos() As String = Settings.Split("|"c)
-            If Settings.Contains(Key) Then
+            If Settings.Contains(Key & ";") Then
                 For N As Integer = 0 To Pos.Length - 1
-                    If Pos(N).Contains(Key) Then
+                    If Pos(N).Contains(Key & ";") Then
                         Dim Temp() As String = Pos(N).Split(";"c)
                         Dim OldIndex As Integer = CInt(Temp(1))
                         ' Replaces the text "key;old", so every copy of that pair in the string
@@ -83,15 +83,15 @@ Module SettingsStore
     Public CurrentCount As Integer
 
     ''' <summary>
-    ''' Returns the number after ";" in the first "|" entry whose text contains SettingKey; matching
-    ''' is by substring.
+    ''' Returns the number after ";" in the first "|" entry whose text contains SettingKey followed
+    ''' by ";".
     ''' </summary>
     Public Function LoadCount() As Integer
         Dim ClientIndex As String = GetSetting(Application.ProductName, Application.ProductName, "ClientIndex", 11)
         Dim Pos() As String = ClientIndex.Split("|"c)
         If SettingKey <> Nothing Then
             For N As Integer = 0 To Pos.Length - 1
-                If Pos(N).Contains(SettingKey) Then
+                If Pos(N).Contains(SettingKey & ";") Then
                     Dim Temp() As String = Pos(N).Split(";"c)
                     Return CInt(Temp(1))
                 End If
