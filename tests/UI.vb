@@ -48,11 +48,13 @@ Module UI
 
     ''' <summary>
     ''' Runs body while each modal dialog that opens is handed once to answer, posted to the message
-    ''' loop so that a dialog it opens is seen too, and is closed if still open at the next look.
+    ''' loop so that a dialog it opens is seen too, and is closed if still open at a look after answer
+    ''' has returned.
     ''' Returns the titles of the dialogs in the order they opened; what answer throws is thrown.
     ''' </summary>
     Public Function Dialogs(ByVal body As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
         Dim seen As New List(Of Form)
+        Dim answered As New List(Of Form)
         Dim titles As New List(Of String)
         Dim failure As ExceptionDispatchInfo = Nothing
         Dim reply = Sub(dialog As Form)
@@ -61,16 +63,17 @@ Module UI
                         Catch ex As Exception
                             failure = ExceptionDispatchInfo.Capture(ex)
                         End Try
+                        answered.Add(dialog)
                     End Sub
         Using look As New Windows.Forms.Timer With {.Interval = 50}
             AddHandler look.Tick, Sub()
                                       For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
-                                          If seen.Contains(dialog) Then
+                                          If answered.Contains(dialog) Then
                                               dialog.Close()
-                                          Else
+                                          ElseIf Not seen.Contains(dialog) Then
                                               seen.Add(dialog)
                                               titles.Add(dialog.Text)
-                                              If answer IsNot Nothing Then dialog.BeginInvoke(reply, dialog)
+                                              If answer IsNot Nothing Then dialog.BeginInvoke(reply, dialog) Else answered.Add(dialog)
                                           End If
                                       Next
                                   End Sub
