@@ -5,7 +5,7 @@ Public Class Debug
     ''' Reads the index through LoadCount, lowers it by one, saves it with SaveClientIndex, then
     ''' copies it into CurrentCount; there is no lower bound, so 0 becomes -1.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim Index As Integer = SettingsStore.LoadCount
         Index -= 1
         SaveClientIndex(SettingsStore.SettingKey, Index)
@@ -27,7 +27,7 @@ Public Class Debug
     ''' Joins six labelled lines with vbNewLine and puts them on the clipboard; the index is read
     ''' again from settings, not taken from CurrentCount.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim ScreenHeight As String = "Client Screen Height: " & My.Computer.Screen.Bounds.Size.Height
         Dim ScreenWidth As String = "Client Screen Width: " & My.Computer.Screen.Bounds.Size.Width
         Dim ClientIndex As String = "Client Index: " & SettingsStore.LoadCount
@@ -40,7 +40,7 @@ Public Class Debug
     ''' <summary>
     ''' Shows the credits form modally, so this dialog waits until it closes.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Tabs.credits.ShowDialog()
     End Sub
 
