@@ -218,29 +218,28 @@ Public Class Main
             ' 500 because CInt rounds 500.5 to even, and outY = 50 + 300 = 350.
             outX = CInt(windowLocation.X + (windowSize.Width / 2)) : outY = CInt(windowLocation.Y + (windowSize.Height / 2) + SettingsStore.CurrentCount)
 
-            ' Passed to ColorRef(cC, oC, rC) as red, green and blue in that order; Byte locals
-            ' start at 0, so if none of the three colour buttons is checked every shape is drawn
-            ' black.
-            Dim cC, oC, rC As Byte
+            ' Byte locals start at 0, so if none of the three colour buttons is checked every shape
+            ' is drawn black.
+            Dim red, green, blue As Byte
 
             Dim cCol As ColorRef
 
             ' RadioButton4 gives pure red, RadioButton3 pure green and RadioButton5 pure blue;
             ' each test is separate and sets all three bytes, so if several were checked the last
             ' one would win.
-            If Form2.RadioButton4.Checked = True Then cC = 255 : oC = 0 : rC = 0
-            If Form2.RadioButton3.Checked = True Then cC = 0 : oC = 255 : rC = 0
-            If Form2.RadioButton5.Checked = True Then cC = 0 : oC = 0 : rC = 255
+            If Form2.RadioButton4.Checked = True Then red = 255 : green = 0 : blue = 0
+            If Form2.RadioButton3.Checked = True Then red = 0 : green = 255 : blue = 0
+            If Form2.RadioButton5.Checked = True Then red = 0 : green = 0 : blue = 255
             ' Each shape below has its own If, so every checked shape is drawn on the same tick.
             ' This one is two 21-pixel lines, outX-10 to outX+10 and outY-10 to outY+10, crossing
             ' at the centre.
             If Form2.RadioButton1.Checked = True Then
                 For i As Integer = outX - 10 To outX + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
                 For i As Integer = outY - 10 To outY + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
             End If
@@ -249,29 +248,29 @@ Public Class Main
             ' giving arms three pixels thick.
             If Form2.RadioButton2.Checked = True Then
                 For i As Integer = outX - 10 To outX + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
                 For i As Integer = outY - 10 To outY + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
 
                 For i As Integer = outX - 10 To outX + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
                 For i As Integer = outX - 10 To outX + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
                 For i As Integer = outY - 10 To outY + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
                 For i As Integer = outY - 10 To outY + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
             End If
@@ -280,20 +279,20 @@ Public Class Main
             ' within two of the centre on either axis, the centre included, are never painted.
             If Form2.RadioButton6.Checked = True Then
                 For i As Integer = outY - 10 To outY - 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
                 For i As Integer = outY + 3 To outY + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
 
                 For i As Integer = outX + 3 To outX + 10
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
                 For i As Integer = outX - 10 To outX - 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
             End If
@@ -304,53 +303,53 @@ Public Class Main
             If Form2.RadioButton7.Checked = True Then
 
                 For i As Integer = outY - 14 To outY - 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
                 For i As Integer = outY + 3 To outY + 14
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
                 For i As Integer = outX + 3 To outX + 14
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
                 For i As Integer = outX - 14 To outX - 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
 
                 For i As Integer = outY - 13 To outY - 4
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
                 For i As Integer = outY + 4 To outY + 13
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
                 For i As Integer = outX + 4 To outX + 13
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
                 For i As Integer = outX - 13 To outX - 4
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
 
                 For i As Integer = outY - 13 To outY - 4
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
                 For i As Integer = outY + 4 To outY + 13
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
                 For i As Integer = outX + 4 To outX + 13
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
                 For i As Integer = outX - 13 To outX - 4
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
             End If
@@ -360,117 +359,117 @@ Public Class Main
             ' radius 25 whose edge meets the arm tips.
             If Form2.RadioButton8.Checked = True Then
                 For i As Integer = outX - 25 To outX + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 5, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 5, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 10, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 10, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 15, cCol)
                 Next
 
                 For i As Integer = outX - 3 To outX + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 15, cCol)
                 Next
 
                 For i As Integer = outY - 25 To outY + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 5, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 5, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 10, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 10, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 15, i, cCol)
                 Next
 
                 For i As Integer = outY - 3 To outY + 3
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 15, i, cCol)
                 Next
 
                 ' These eight loops widen the last eight pixels of each arm to three pixels.
                 For i As Integer = outY - 25 To outY - 18
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
 
                 For i As Integer = outY - 25 To outY - 18
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
 
                 For i As Integer = outY + 18 To outY + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
 
                 For i As Integer = outY + 18 To outY + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
 
                 For i As Integer = outX - 25 To outX - 18
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
 
                 For i As Integer = outX - 25 To outX - 18
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
                 For i As Integer = outX + 18 To outX + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
 
                 For i As Integer = outX + 18 To outX + 25
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
-                Dim cc3 As ColorRef = New ColorRef(cC, oC, rC)
+                Dim cc3 As ColorRef = New ColorRef(red, green, blue)
                 rasterCircle(outX, outY, 25, cc3)
             End If
 
@@ -480,156 +479,156 @@ Public Class Main
             If Form2.RadioButton10.Checked = True Then
 
                 For i As Integer = outX - 50 To outX + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 10, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 10, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 20, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 20, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 30, cCol)
                 Next
 
                 For i As Integer = outX - 6 To outX + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 30, cCol)
                 Next
 
                 For i As Integer = outY - 50 To outY + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 10, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 10, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 20, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 20, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 30, i, cCol)
                 Next
 
                 For i As Integer = outY - 6 To outY + 6
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 30, i, cCol)
                 Next
 
                 For i As Integer = outY - 50 To outY - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
 
                 For i As Integer = outY - 50 To outY - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 2, i, cCol)
                 Next
 
                 For i As Integer = outY - 50 To outY - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
 
                 For i As Integer = outY - 50 To outY - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 2, i, cCol)
                 Next
 
                 For i As Integer = outY + 36 To outY + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 1, i, cCol)
                 Next
 
                 For i As Integer = outY + 36 To outY + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX + 2, i, cCol)
                 Next
 
                 For i As Integer = outY + 36 To outY + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 1, i, cCol)
                 Next
 
                 For i As Integer = outY + 36 To outY + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, outX - 2, i, cCol)
                 Next
 
                 For i As Integer = outX - 50 To outX - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
 
                 For i As Integer = outX - 50 To outX - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 2, cCol)
                 Next
 
                 For i As Integer = outX - 50 To outX - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
                 For i As Integer = outX - 50 To outX - 36
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 2, cCol)
                 Next
 
                 For i As Integer = outX + 36 To outX + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 1, cCol)
                 Next
 
                 For i As Integer = outX + 36 To outX + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY + 2, cCol)
                 Next
 
                 For i As Integer = outX + 36 To outX + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
                 For i As Integer = outX + 36 To outX + 50
-                    cCol = New ColorRef(cC, oC, rC)
+                    cCol = New ColorRef(red, green, blue)
                     SetPixel(cdc, i, outY - 2, cCol)
                 Next
 
-                Dim cc3 As ColorRef = New ColorRef(cC, oC, rC)
+                Dim cc3 As ColorRef = New ColorRef(red, green, blue)
                 rasterCircle(outX, outY, 50, cc3)
             End If
 
