@@ -63,8 +63,7 @@ Public Class Main
     End Function
 
     ''' <summary>
-    ''' Button1_Click passes 1, the SW_SHOWNORMAL value that also appears in the constants above and
-    ''' in WNDSTATE.
+    ''' Button1_Click passes SW_SHOWNORMAL, the value that WNDSTATE also names.
     ''' </summary>
     Private Declare Auto Function ShowWindow Lib "user32.dll" (ByVal p_hWnd As IntPtr, ByVal p_nCmdShow As Integer) As Boolean
 
@@ -165,9 +164,9 @@ Public Class Main
         DrawCrosshair.Start()
         Try
             ' Both calls index the first matching process, so an empty match throws here and jumps
-            ' to the catch block; ShowWindow's 1 shows the window in its normal state.
+            ' to the catch block; SW_SHOWNORMAL shows the window in its normal state.
             AppActivate(Process.GetProcessesByName(Processes.TextBox1.Text)(0).Id)
-            ShowWindow(Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowHandle, 1)
+            ShowWindow(Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowHandle, SW_SHOWNORMAL)
             ' Options (Button4) stays disabled while drawing, so Processes, whose process name every
             ' tick reads, cannot be opened from this form mid-draw.
             Form1.Button1.Enabled = True
