@@ -50,7 +50,7 @@ Public Class Debug
     ''' </summary>
     Private Sub SaveClientIndex(ByVal Key As String, ByVal Index As Integer)
         If Key <> Nothing Then
-            Dim Settings As String = GetSetting(Application.ProductName, Application.ProductName, "ClientIndex", CStr(11))
+            Dim Settings As String = GetSetting(Application.ProductName, Application.ProductName, "ClientIndex", "11")
             Dim Pos() As String = Settings.Split("|"c)
             If Settings.Contains(Key & ";") Then
                 For N As Integer = 0 To Pos.Length - 1

@@ -125,8 +125,7 @@ Public Class Main
     ''' nothing matches, indexing the empty array throws IndexOutOfRangeException to the caller.
     ''' </summary>
     Public Shared Function GetWindowName() As String
-        Dim m As String = Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowTitle
-        Return m
+        Return Process.GetProcessesByName(Processes.TextBox1.Text)(0).MainWindowTitle
     End Function
 
     ''' <summary>
@@ -196,7 +195,6 @@ Public Class Main
     ''' </summary>
     Private Sub DrawCrosshair_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawCrosshair.Tick
         Try
-            Dim Y = My.Computer.Screen.Bounds.Height
             ' Looking the process up on every tick lets the crosshair follow the window, and it is
             ' also how a closed game is noticed: the empty match throws and the catch block stops
             ' drawing.
@@ -468,8 +466,7 @@ Public Class Main
                     SetPixel(cdc, i, outY - 1, cCol)
                 Next
 
-                Dim cc3 As ColorRef = New ColorRef(red, green, blue)
-                rasterCircle(outX, outY, 25, cc3)
+                rasterCircle(outX, outY, 25, New ColorRef(red, green, blue))
             End If
 
             ' The same layout scaled up: a 101-pixel cross (±50), 13-pixel tick marks at 10, 20
@@ -627,8 +624,7 @@ Public Class Main
                     SetPixel(cdc, i, outY - 2, cCol)
                 Next
 
-                Dim cc3 As ColorRef = New ColorRef(red, green, blue)
-                rasterCircle(outX, outY, 50, cc3)
+                rasterCircle(outX, outY, 50, New ColorRef(red, green, blue))
             End If
 
         Catch ex As Exception
